@@ -254,6 +254,7 @@ Partial Public Class Main_Form
         Me.Pict.SizeMode = System.Windows.Forms.PictureBoxSizeMode.CenterImage
         Me.Pict.TabIndex = 6
         Me.Pict.TabStop = False
+        Me.Pict.WaitOnLoad = True
         Me.ToolTip2.SetToolTip(Me.Pict, "Drag images here to start upload")
         '
         'ContextMenuStrip1

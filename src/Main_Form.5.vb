@@ -417,10 +417,10 @@ Partial Public Class Main_Form
             Pict.ImageLocation = dfiles(0)
         Else
 
-            ' A path containing "/" is treated as a web address. The name after the last "/"
-            ' ("a/b/pic.png" gives "pic.png") is downloaded into the temp folder by
+            ' A path with a scheme ("://") is a web address. The name after the last "/"
+            ' ("http://a/b/pic.png" gives "pic.png") is downloaded into the temp folder by
             ' BackgroundWorker1, and no upload starts here.
-            If pth.Contains("/") Then
+            If pth.Contains("://") Then
                 'from web
                 Dim x As String = pth
                 imgname = x.Substring(x.LastIndexOf("/") + 1)
