@@ -141,6 +141,7 @@ Partial Public Class Main_Form
             Dim responseReader As StreamReader = New StreamReader(responseStream)
 
             Dim TheResponse As String = responseReader.ReadToEnd
+            responseWeb.Close()
 
             Return TheResponse
 
@@ -216,6 +217,7 @@ Partial Public Class Main_Form
             Dim responseReader As StreamReader = New StreamReader(responseStream)
 
             Dim TheResponse As String = responseReader.ReadToEnd
+            responseWeb.Close()
 
             Return TheResponse
 

@@ -376,10 +376,7 @@ Partial Public Class Main_Form
 
     End Sub
 
-    ''' <summary>
-    ''' This also handles Retry.Click, so Retry runs this abort path as well as Retry_Click.
-    ''' </summary>
-    Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Retry.Click, Cancel.Click
+    Private Sub Cancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel.Click
         Try
             If thread1.ThreadState = System.Threading.ThreadState.Running Then
                 thread1.Abort()

@@ -95,12 +95,20 @@ Public Module Harness
     End Function
 
     Public Function GetField(ByVal target As Object, ByVal name As String) As Object
-        Return target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).GetValue(target)
+        Return FieldOf(target, name).GetValue(target)
     End Function
 
     Public Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
-        target.GetType().GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic).SetValue(target, value)
+        FieldOf(target, name).SetValue(target, value)
     End Sub
+
+    Private Function FieldOf(ByVal target As Object, ByVal name As String) As FieldInfo
+        Dim type As Type = target.GetType()
+        Do Until type.GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic) IsNot Nothing
+            type = type.BaseType
+        Loop
+        Return type.GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic)
+    End Function
 
     ' A picture made for the test: width x height of one colour, saved in the given format.
     Public Function Picture(ByVal name As String, ByVal colour As Color, Optional ByVal width As Integer = 60, Optional ByVal height As Integer = 40) As String
