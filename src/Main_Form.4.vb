@@ -313,6 +313,7 @@ Partial Public Class Main_Form
 
 		If HTML = "" Then
 			log("response is empty !!")
+			Return aReturnedURLs
 		End If
 
 		HTML = HTML.Substring(HTML.IndexOf("http://imagik.fr/thumb/") + "http://imagik.fr/thumb/".Length)
