@@ -109,6 +109,7 @@ Partial Public Class Main_Form
                 My.Settings.im_pw = ""
                 My.Settings.im_usr = ""
                 HostSelect.Visible = True
+                loggdin = False
             End If
         End If
 
@@ -301,6 +302,7 @@ Partial Public Class Main_Form
                 showlogin.Tag = "logout"
                 Label2.Text = " "
                 myimgs.Visible = True
+                loggdin = True
                 th.Hide()
 
             Case "loginerr"
@@ -311,6 +313,7 @@ Partial Public Class Main_Form
                 im_cookie = New System.Net.CookieContainer()
                 myimages = ""
                 Label2.Text = " "
+                loggdin = False
             Case "copy"
                 If Pict.ImageLocation <> Nothing Then
                     Clipboard.SetText(Pict.ImageLocation)
@@ -422,6 +425,13 @@ Partial Public Class Main_Form
     Private Sub Pict_LoadCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs) Handles Pict.LoadCompleted
 
         _mainthrobber.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Restores the remembered session: with Remember me on and an ImageShack account stored, logs in.
+    ''' </summary>
+    Private Sub Main_Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+        If My.Settings.remember And My.Settings.im_usr <> "" And HostSelect.SelectedIndex = 0 Then login(My.Settings.im_usr, My.Settings.im_pw)
     End Sub
 
     Private Sub CloseToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
