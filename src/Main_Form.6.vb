@@ -114,7 +114,7 @@ Partial Public Class Main_Form
 
         My.Settings.defaulthost = HostSelect.Text
         For Each procThread As ProcessThread In Process.GetCurrentProcess().Threads
-            If procThread.ThreadState = System.Diagnostics.ThreadState.Initialized Then
+            If procThread IsNot Nothing AndAlso procThread.ThreadState = System.Diagnostics.ThreadState.Initialized Then
 
                 procThread.Dispose()
             End If

@@ -278,7 +278,7 @@ Partial Public Class Main_Form
     End Sub
 
 
-    Private Sub Pict_Click(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub Pict_Click(ByVal sender As Object, ByVal e As MouseEventArgs) Handles Pict.MouseClick
         If e.Button <> Windows.Forms.MouseButtons.Left Then Exit Sub
         Try
 
@@ -434,8 +434,37 @@ Partial Public Class Main_Form
         If My.Settings.remember And My.Settings.im_usr <> "" And HostSelect.SelectedIndex = 0 Then login(My.Settings.im_usr, My.Settings.im_pw)
     End Sub
 
-    Private Sub CloseToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub CloseToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CloseToolStripMenuItem1.Click
+        keepOpen = True
         Me.Close()
+    End Sub
+
+    Private Sub ShowToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ShowToolStripMenuItem.Click
+        NotifyIcon1_MouseDoubleClick(NotifyIcon1, Nothing)
+    End Sub
+
+    Private Sub SettingsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SettingsToolStripMenuItem.Click
+        login_mup(conf, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+    End Sub
+
+    Private Sub TransparencyOnOffToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles TransparencyOnOffToolStripMenuItem.Click
+        If Me.Opacity < 1 Then
+            Me.Opacity = 1
+        Else
+            Me.Opacity = 0.7
+        End If
+    End Sub
+
+    Private Sub ViewInBrowserToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles ViewInBrowserToolStripMenuItem.Click
+        Try
+            If Pict.ImageLocation <> Nothing AndAlso Pict.ImageLocation.StartsWith("http://") Then Process.Start(Pict.ImageLocation)
+        Catch ex As Exception
+            log("View in browser: " + ex.Message)
+        End Try
+    End Sub
+
+    Private Sub Pict_LocationChanged(sender As Object, e As EventArgs) Handles Pict.LocationChanged
+        p.Location = Pict.Location
     End Sub
 
     Private Sub HostSelect_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles HostSelect.SelectedIndexChanged
