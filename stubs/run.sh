@@ -18,6 +18,6 @@ export http_proxy=http://127.0.0.1:$port
 export PATH=$here/browser:$PATH
 # Mono's registry starts without the keys that Windows always holds.
 export MONO_REGISTRY_PATH=$PIX_TMP/registry
-mkdir -p "$MONO_REGISTRY_PATH/ClassesRoot/*/shell" "$MONO_REGISTRY_PATH/ClassesRoot/SystemFileAssociations/image/shell"
+mkdir -p "$MONO_REGISTRY_PATH/ClassesRoot/*/shell" "$MONO_REGISTRY_PATH/ClassesRoot/systemfileassociations/image/shell"
 export MONO_IOMAP=all
 exec mono "$root/src/bin/Debug/net48/PixUploader.exe" "$@"

@@ -6,6 +6,6 @@ dotnet build -nologo -v q "$root/tests/PixUploader.Tests/PixUploader.Tests.vbpro
 runner=$HOME/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
 export HOME=$(mktemp -d)
 export PIX_TMP=$HOME/pix MONO_REGISTRY_PATH=$HOME/registry MONO_IOMAP=all PATH=$root/stubs/browser:$PATH
-mkdir -p "$PIX_TMP" "$MONO_REGISTRY_PATH/ClassesRoot/*/shell" "$MONO_REGISTRY_PATH/ClassesRoot/SystemFileAssociations/image/shell"
+mkdir -p "$PIX_TMP" "$MONO_REGISTRY_PATH/ClassesRoot/*/shell" "$MONO_REGISTRY_PATH/ClassesRoot/systemfileassociations/image/shell"
 cd "$root/tests/PixUploader.Tests/bin/Debug/net48"
 xvfb-run -a mono "$runner" PixUploader.Tests.dll -parallel none "$@"
