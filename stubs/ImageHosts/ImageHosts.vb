@@ -148,6 +148,7 @@ Public Module ImageHosts
 
     Private Sub Send(ByVal response As HttpListenerResponse, ByVal status As Integer, ByVal type As String, ByVal bytes As Byte())
         response.StatusCode = status
+        response.KeepAlive = False
         response.ContentType = type
         response.ContentLength64 = bytes.Length
         response.OutputStream.Write(bytes, 0, bytes.Length)

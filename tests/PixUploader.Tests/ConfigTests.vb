@@ -15,6 +15,7 @@ Public Class ConfigTests
     <Fact>
     Public Sub AnUploadCarriesTheLogoAtTheCheckedPositionsScaled()
         Dim logo As String = Picture("logo.png", Color.Red, 10, 10)
+        Dim form As Main_Form = UploadTests.Ready(1)
         Dim config As Config = OpenSettings()
         PixUploader.My.Settings.logo = logo
         PixUploader.My.Settings.logotext = ""
@@ -24,8 +25,6 @@ Public Class ConfigTests
                config.C1.Checked = True
                config.C9.Checked = True
            End Sub)
-        Dim form As Main_Form = App()
-        UI(Sub() form.HostSelect.SelectedIndex = 1)
         UI(Sub() form.carry(" ", Picture("stamped.png", Color.White, 100, 80)))
         Assert.True(UploadTests.Finished(form))
         Using uploaded As New Bitmap(New IO.MemoryStream(Fetch(Ask(Function() form.DLink.Text))))
@@ -41,6 +40,7 @@ Public Class ConfigTests
     <Fact>
     Public Sub ThePositionBoxesMakeTheCheckString()
         Dim config As Config = OpenSettings()
+        UI(Sub() CallMember(config, "LinkLabel1_LinkClicked", config.LinkLabel1, Nothing))
         UI(Sub()
                config.C7.Checked = True
                config.C1.Checked = True

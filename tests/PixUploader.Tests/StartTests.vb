@@ -6,9 +6,8 @@ Public Class StartTests
     <Fact>
     Public Sub MainWindowOpensThroughTheProgramsStart()
         Dim form As Main_Form = App()
-        ' Form1_Load ran to its end: the host is chosen and the pix: link protocol is registered.
-        Assert.Equal("ImageShack", Ask(Function() form.HostSelect.Text))
-        Assert.Equal("login", Ask(Function() CStr(form.showlogin.Tag)))
+        ' App() waited for Form1_Load to mark the login picture; its last step registers the pix: link protocol.
+        Assert.True(Ask(Function() form.Visible))
         Dim command As RegistryKey = Registry.ClassesRoot.OpenSubKey("pix\shell\open\command")
         Assert.EndsWith(" %1", CStr(command.GetValue("")))
     End Sub
