@@ -30,6 +30,9 @@ Public Module Harness
         Background(Sub() ImageHosts.ImageHosts.Main({Port.ToString(), "demo", "secret", store}))
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & Port)
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & Port)
+        ' Mono ends the program on an exception in a window's message handling (its LinkLabel painter throws
+        ' now and then); Windows offers to go on. The tests go on, and print it.
+        AddHandler Application.ThreadException, Sub(sender, e) Console.WriteLine("UI thread: " & e.Exception.ToString())
         Dim ui As New Thread(Sub() PixUploader.My.MyProject.Application.Run(New String() {})) With {.IsBackground = True}
         ui.SetApartmentState(ApartmentState.STA)
         ui.Start()
