@@ -306,8 +306,9 @@ Partial Public Class Main_Form
                 ' The temp copy gets the current minute and second appended without padding. At
                 ' 12:05:07, "cat.png" becomes "cat57.png". An existing copy with the same name is
                 ' overwritten.
-                My.Computer.FileSystem.CopyFile(img, tmp & fname & DateTime.Now.Minute.ToString & DateTime.Now.Second.ToString & ext, True)
-                img = tmp & fname & DateTime.Now.Minute.ToString & DateTime.Now.Second.ToString & ext
+                Dim copy As String = tmp & fname & DateTime.Now.Minute.ToString & DateTime.Now.Second.ToString & ext
+                My.Computer.FileSystem.CopyFile(img, copy, True)
+                img = copy
                 ' Only ix values 0 to 3 choose a host. Any other value leaves up empty, so nothing
                 ' is shown or stored for that file.
                 Select Case ix
