@@ -69,7 +69,8 @@ Public Class Recent
             ' In VB, comparing a String to Nothing with = treats Nothing as "". An empty setting
             ' therefore counts as no uploads too, and the form closes.
             If Not My.Settings.uploads = Nothing Then
-                all = My.Settings.uploads
+                ' Mono's settings file gives the list back without its first line break and with LF alone.
+                all = vbNewLine & String.Join(vbNewLine, My.Settings.uploads.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
                 Linx = all.Split(vbNewLine)
                 count = Linx.Length
                 If Not Main_Form.minimode Then
@@ -490,7 +491,7 @@ Public Class Recent
                 P.Width = Me.Width
 
                 If Not My.Settings.uploads = Nothing Then
-                    all = My.Settings.uploads
+                    all = vbNewLine & String.Join(vbNewLine, My.Settings.uploads.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
                     Linx = all.Split(vbNewLine)
                     count = Linx.Length
 

@@ -118,9 +118,10 @@ Public Class WindowTests
         Reply = "Yes"
         Assert.Equal("No Images", Ask(Function() recent.Label2.Text))
         Assert.Equal("", PixUploader.My.Settings.uploads)
-        PixUploader.My.Settings.uploads = vbNewLine & link1
+        ' As the settings file gives the list back at the next start under Mono.
+        PixUploader.My.Settings.uploads = link1 & vbLf & link2
         UI(Sub() recent.Button1.PerformClick())
-        Assert.Equal({link1}, boxes())
+        Assert.Equal({link2, link1}, boxes())
         UI(Sub() recent.Close())
     End Sub
 
