@@ -9,7 +9,7 @@ export PIX_TMP=$HOME/pix MONO_REGISTRY_PATH=$HOME/registry MONO_IOMAP=all PATH=$
 mkdir -p "$PIX_TMP" "$MONO_REGISTRY_PATH/ClassesRoot/*/shell" "$MONO_REGISTRY_PATH/ClassesRoot/systemfileassociations/image/shell"
 cd "$root/tests/PixUploader.Tests/bin/Debug/net48"
 # Forms left to Mono's finalizers can throw as the runner exits, so the results file, not the exit code, decides.
-xvfb-run -a mono "$runner" PixUploader.Tests.dll -parallel none -noappdomain -xml "$HOME/results.xml" "$@" || true
+timeout 1800 xvfb-run -a mono "$runner" PixUploader.Tests.dll -parallel none -noappdomain -xml "$HOME/results.xml" "$@" || true
 result=$(grep -o '<assembly [^>]*>' "$HOME/results.xml" 2>/dev/null) || { echo "no test results"; exit 1; }
 passed=$(echo "$result" | sed 's/.* passed="\([0-9]*\)".*/\1/')
 failed=$(echo "$result" | sed 's/.* failed="\([0-9]*\)".*/\1/')

@@ -1,6 +1,7 @@
 Imports Microsoft.Win32
 Imports PixUploader
 
+<Collection("program")>
 Public Class ConfigTests
 
     ' The settings window as the tray menu's Settings item opens it.

@@ -9,12 +9,26 @@ Imports PixUploader
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
+' Every test class is in this collection, so the program ends once, after the last test.
+<CollectionDefinition("program")>
+Public Class ProgramRun
+    Implements ICollectionFixture(Of ProgramEnd)
+End Class
+
+Public Class ProgramEnd
+    Implements IDisposable
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Harness.Finish()
+    End Sub
+End Class
+
 Public Module Harness
     Public Port As Integer
     Public ReadOnly Messages As New List(Of String)
     ' The button the watcher clicks on a message box that has it; otherwise it clicks OK.
     Public Reply As String = "Yes"
     Private mainForm As Main_Form
+    Private uiThread As Thread
 
     Public Function App() As Main_Form
         SyncLock Messages
@@ -33,15 +47,23 @@ Public Module Harness
         ' Mono ends the program on an exception in a window's message handling (its LinkLabel painter throws
         ' now and then); Windows offers to go on. The tests go on, and print it.
         AddHandler Application.ThreadException, Sub(sender, e) Console.WriteLine("UI thread: " & e.Exception.ToString())
-        Dim ui As New Thread(Sub() PixUploader.My.MyProject.Application.Run(New String() {})) With {.IsBackground = True}
-        ui.SetApartmentState(ApartmentState.STA)
-        ui.Start()
+        uiThread = New Thread(Sub() PixUploader.My.MyProject.Application.Run(New String() {})) With {.IsBackground = True}
+        uiThread.SetApartmentState(ApartmentState.STA)
+        uiThread.Start()
         Assert.True(WaitUntil(Function() OpenForms().OfType(Of Main_Form).Any(Function(f) f.Visible)), "main window did not open")
         Dim form As Main_Form = OpenForms().OfType(Of Main_Form).First()
         ' Form1_Load marks the login picture last but one; the window is visible before Load ends.
         Assert.True(WaitUntil(Function() form.IsHandleCreated AndAlso CStr(form.Invoke(Function() form.showlogin.Tag)) = "login"), "Form1_Load did not end")
         mainForm = form
         Background(AddressOf AnswerMessageBoxes)
+    End Sub
+
+    ' Ends the program as its window's closing does, so that no window is left when the runner exits.
+    Public Sub Finish()
+        If mainForm Is Nothing Then Return
+        PixUploader.My.Settings.tray = 0
+        mainForm.BeginInvoke(New MethodInvoker(AddressOf Application.Exit))
+        uiThread.Join(10000)
     End Sub
 
     Private Sub Background(ByVal work As ThreadStart)

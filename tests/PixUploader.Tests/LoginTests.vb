@@ -1,6 +1,7 @@
 Imports System.Net
 Imports PixUploader
 
+<Collection("program")>
 Public Class LoginTests
 
     Private Shared ReadOnly Left As New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0)

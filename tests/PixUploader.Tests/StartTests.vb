@@ -1,6 +1,7 @@
 Imports PixUploader
 Imports Microsoft.Win32
 
+<Collection("program")>
 Public Class StartTests
 
     <Fact>

@@ -4,6 +4,7 @@ Imports System.Net
 Imports Microsoft.VisualBasic.ApplicationServices
 Imports PixUploader
 
+<Collection("program")>
 Public Class UploadTests
 
     ' Chooses the host and clears what the last upload left, as a new session would show it.

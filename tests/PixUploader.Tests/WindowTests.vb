@@ -1,5 +1,6 @@
 Imports PixUploader
 
+<Collection("program")>
 Public Class WindowTests
 
     Private Shared Function Click(ByVal button As MouseButtons) As MouseEventArgs
