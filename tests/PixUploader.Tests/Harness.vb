@@ -123,10 +123,6 @@ Public Module Harness
         Return FieldOf(target, name).GetValue(target)
     End Function
 
-    Public Sub SetField(ByVal target As Object, ByVal name As String, ByVal value As Object)
-        FieldOf(target, name).SetValue(target, value)
-    End Sub
-
     Private Function FieldOf(ByVal target As Object, ByVal name As String) As FieldInfo
         Dim type As Type = target.GetType()
         Do Until type.GetField(name, BindingFlags.Instance Or BindingFlags.Public Or BindingFlags.NonPublic) IsNot Nothing
