@@ -152,9 +152,11 @@ err:
             oplbl.Text = opct.Value.ToString & "%"
         End If
         ' A scale of 0 means it was never saved, because the table never stores 0. In that case
-        ' the slider starts at 5 (x1).
+        ' the slider starts at 5 (x1), and the logo is drawn at x1.
         If My.Settings.scale = Nothing Then
             skale.Value = 5
+            My.Settings.scale1 = 5
+            My.Settings.scale = 1
         Else
             skale.Value = My.Settings.scale1
             sklbl.Text = "x" & My.Settings.scale.ToString
@@ -184,6 +186,9 @@ err:
         If My.Settings.logocol.Equals(Nothing) = False Then
             logotxt.ForeColor = My.Settings.logocol
             textcol.BackColor = My.Settings.logocol
+            ' Set, so that Mono's settings file keeps it: Mono writes a setting still at its default as
+            ' empty, and reads that back as no colour at the next start.
+            My.Settings.logocol = My.Settings.logocol
         End If
         ' The transparent colour is applied only if the checkbox is on.
         Call RefreshAll(Nothing, Nothing, trans.Checked)

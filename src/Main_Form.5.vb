@@ -500,9 +500,9 @@ Partial Public Class Main_Form
         End If
     End Sub
 
-    Private Sub Main_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Click
+    Private Sub Main_Click(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseClick
         ' A middle click in minimode toggles opacity between 1 and 0.7.
-        If MouseButtons = Windows.Forms.MouseButtons.Middle And minimode = True Then
+        If e.Button = Windows.Forms.MouseButtons.Middle And minimode = True Then
             If Me.Opacity < 1 Then
                 Me.Opacity = 1
             Else

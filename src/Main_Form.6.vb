@@ -130,7 +130,21 @@ Partial Public Class Main_Form
         End If
     End Sub
 
+    ''' <summary>
+    ''' With tray 1 or 3, minimizing hides the window to the tray icon, as closing does with 2 or 3.
+    ''' While the icon shows, the window is in the tray already and is being shown again.
+    ''' </summary>
+    Private Sub main_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Resize
+        If Me.WindowState = FormWindowState.Minimized And NotifyIcon1.Visible = False And (My.Settings.tray = 1 Or My.Settings.tray = 3) Then
+            NotifyIcon1.Visible = True
+            Me.Visible = False
+        End If
+    End Sub
+
     Private Sub Form1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Windows raises Load once; Mono raises it again each time it makes the window anew (ShowInTaskbar),
+        ' which would put back the picture box's first size and picture.
+        RemoveHandler MyBase.Load, AddressOf Form1_Load
 
         Me.AllowDrop = True
         c1 = usrfield.ForeColor

@@ -320,6 +320,7 @@ Partial Public Class Main_Form
                     Lbl.Text = "Link Copied (Auto)"
 
                 End If
+                Label2.Text = " "
         End Select
         If Label2.Text.StartsWith("info") Then
             welcome.Text = "Welcome back " & Label2.Text.Substring(4)
@@ -431,7 +432,7 @@ Partial Public Class Main_Form
     ''' Restores the remembered session: with Remember me on and an ImageShack account stored, logs in.
     ''' </summary>
     Private Sub Main_Form_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
-        If My.Settings.remember And My.Settings.im_usr <> "" And HostSelect.SelectedIndex = 0 Then login(My.Settings.im_usr, My.Settings.im_pw)
+        If My.Settings.remember And My.Settings.im_usr <> "" And HostSelect.SelectedIndex = 0 Then HostSelect.Visible = False : login(My.Settings.im_usr, My.Settings.im_pw)
     End Sub
 
     Private Sub CloseToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles CloseToolStripMenuItem1.Click

@@ -71,7 +71,7 @@ Public Class Recent
             If Not My.Settings.uploads = Nothing Then
                 ' Mono's settings file gives the list back without its first line break and with LF alone.
                 all = vbNewLine & String.Join(vbNewLine, My.Settings.uploads.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
-                Linx = all.Split(vbNewLine)
+                Linx = all.Split({vbNewLine}, StringSplitOptions.None)
                 count = Linx.Length
                 If Not Main_Form.minimode Then
                     Main_Form.WindowState = FormWindowState.Minimized
@@ -492,7 +492,7 @@ Public Class Recent
 
                 If Not My.Settings.uploads = Nothing Then
                     all = vbNewLine & String.Join(vbNewLine, My.Settings.uploads.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries))
-                    Linx = all.Split(vbNewLine)
+                    Linx = all.Split({vbNewLine}, StringSplitOptions.None)
                     count = Linx.Length
 
                     Main_Form.WindowState = FormWindowState.Minimized

@@ -9,7 +9,9 @@ export PIX_TMP=$HOME/pix MONO_REGISTRY_PATH=$HOME/registry MONO_IOMAP=all PATH=$
 mkdir -p "$PIX_TMP" "$MONO_REGISTRY_PATH/ClassesRoot/*/shell" "$MONO_REGISTRY_PATH/ClassesRoot/systemfileassociations/image/shell"
 cd "$root/tests/PixUploader.Tests/bin/Debug/net48"
 # Forms left to Mono's finalizers can throw as the runner exits, so the results file, not the exit code, decides.
-timeout 1800 xvfb-run -a mono "$runner" PixUploader.Tests.dll -parallel none -noappdomain -xml "$HOME/results.xml" "$@" || true
+# openbox is the window manager: without one, no window is ever minimized.
+timeout 1800 xvfb-run -a -s "-screen 0 1280x1024x24 -noreset" sh -c 'openbox > /dev/null 2>&1 & exec mono "$@"' mono \
+  "$runner" PixUploader.Tests.dll -parallel none -noappdomain -xml "$HOME/results.xml" "$@" || true
 result=$(grep -o '<assembly [^>]*>' "$HOME/results.xml" 2>/dev/null) || { echo "no test results"; exit 1; }
 passed=$(echo "$result" | sed 's/.* passed="\([0-9]*\)".*/\1/')
 failed=$(echo "$result" | sed 's/.* failed="\([0-9]*\)".*/\1/')

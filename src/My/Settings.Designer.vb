@@ -282,7 +282,7 @@ Namespace My
 
         <Global.System.Configuration.UserScopedSettingAttribute(),  _
          Global.System.Diagnostics.DebuggerNonUserCodeAttribute(),  _
-         Global.System.Configuration.DefaultSettingValueAttribute("")>  _
+         Global.System.Configuration.DefaultSettingValueAttribute("Black")>  _
         Public Property logocol() As Global.System.Drawing.Color
             Get
                 Return CType(Me("logocol"),Global.System.Drawing.Color)

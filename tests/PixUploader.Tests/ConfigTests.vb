@@ -39,6 +39,26 @@ Public Class ConfigTests
     End Sub
 
     <Fact>
+    Public Sub FreshSettingsDrawTheLogoAtX1AndTheTextVisible()
+        Dim config As Config = OpenSettings()
+        PixUploader.My.Settings.scale = 0
+        PixUploader.My.Settings.logo = Picture("freshlogo.png", Color.Red, 10, 10)
+        PixUploader.My.Settings.check = "1"
+        PixUploader.My.Settings.usetransp = False
+        PixUploader.My.Settings.logotext = "Pix"
+        PixUploader.My.Settings.logotxtpos = New Point(0, 20)
+        UI(Sub() CallMember(config, "cfg_Load", config, EventArgs.Empty))
+        Using marked As New Bitmap(App.insertLogo(Picture("fresh.png", Color.White, 100, 50)))
+            Assert.Equal(Color.Red.ToArgb(), marked.GetPixel(9, 9).ToArgb())
+            Assert.Equal(Color.White.ToArgb(), marked.GetPixel(12, 5).ToArgb())
+            ' The text in the colour that fresh settings hold.
+            Assert.Contains(Enumerable.Range(0, 600), Function(i) marked.GetPixel(i Mod 40, 20 + i \ 40).R < 100)
+        End Using
+        PixUploader.My.Settings.logo = ""
+        PixUploader.My.Settings.logotext = ""
+    End Sub
+
+    <Fact>
     Public Sub ThePositionBoxesMakeTheCheckString()
         Dim config As Config = OpenSettings()
         UI(Sub() CallMember(config, "LinkLabel1_LinkClicked", config.LinkLabel1, Nothing))

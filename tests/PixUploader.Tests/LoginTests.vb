@@ -67,12 +67,16 @@ Public Class LoginTests
     <Fact>
     Public Sub ARememberedAccountLogsInWhenTheWindowIsShown()
         Dim form As Main_Form = UploadTests.Ready(0)
-        UI(Sub() form.welcome.Text = "")
+        UI(Sub()
+               form.welcome.Text = ""
+               form.HostSelect.Visible = True
+           End Sub)
         PixUploader.My.Settings.remember = True
         PixUploader.My.Settings.im_usr = "demo"
         ' The arrow stores the password field as shown, with the mark a remembered password carries.
         PixUploader.My.Settings.im_pw = "remo###thissecret"
         UI(Sub() CallMember(form, "OnShown", EventArgs.Empty))
+        Assert.False(Ask(Function() form.HostSelect.Visible))
         Assert.True(WaitUntil(Function() Ask(Function() form.welcome.Text) = "Welcome back demo"))
         Assert.True(WaitUntil(Function() GetField(form, "loggdin")))
     End Sub

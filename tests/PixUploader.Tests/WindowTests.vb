@@ -10,19 +10,29 @@ Public Class WindowTests
     <Fact>
     Public Sub MiniModeAndBackRestoresTheLayout()
         Dim form As Main_Form = UploadTests.Ready()
+        Dim file As String = Picture("mini.png", Color.Khaki)
+        UI(Sub() form.Pict.ImageLocation = file)
         UI(Sub() form.Mini.PerformClick())
         Assert.True(form.minimode)
         Assert.Equal(FormBorderStyle.None, Ask(Function() form.FormBorderStyle))
         Assert.True(Ask(Function() form.TopMost))
         Assert.Equal(0.7, Ask(Function() form.Opacity), 2)
         Assert.Equal(New Point(10, 20), Ask(Function() form.p.Location))
+        Assert.Equal(New Size(120, 100), Ask(Function() form.Pict.Size))
+        Assert.Equal(New Size(60, 40), Ask(Function() form.Pict.Image.Size))
         UI(Sub() form.TransparencyOnOffToolStripMenuItem.PerformClick())
         Assert.Equal(1.0, Ask(Function() form.Opacity), 2)
+        ' A middle click on the window switches the transparency, a left click does not.
+        UI(Sub() CallMember(form, "OnMouseClick", Click(MouseButtons.Middle)))
+        Assert.Equal(0.7, Ask(Function() form.Opacity), 2)
+        UI(Sub() CallMember(form, "OnMouseClick", Click(MouseButtons.Left)))
+        Assert.Equal(0.7, Ask(Function() form.Opacity), 2)
         UI(Sub() CallMember(form, "NormalModeToolStripMenuItem_Click", form, EventArgs.Empty))
         Assert.False(form.minimode)
         Assert.False(Ask(Function() form.TopMost))
         Assert.Equal(New Point(68, 58), Ask(Function() form.Pict.Location))
         Assert.Equal(New Point(68, 58), Ask(Function() form.p.Location))
+        Assert.Equal(New Size(60, 40), Ask(Function() form.Pict.Image.Size))
         Assert.True(Ask(Function() form.recently_uploaded.Visible))
     End Sub
 
@@ -68,6 +78,43 @@ Public Class WindowTests
     End Sub
 
     <Fact>
+    Public Sub AutoCopyPutsEachUploadsLinkOnTheClipboard()
+        PixUploader.My.Settings.autocopy = True
+        Try
+            For Each name As String In {"auto1.png", "auto2.png"}
+                Dim form As Main_Form = UploadTests.Ready(1)
+                Dim file As String = Picture(name, Color.Khaki)
+                UI(Sub() form.carry(" ", file))
+                Assert.Equal(UploadTests.Uploaded(form, file), Ask(Function() Clipboard.GetText()))
+            Next
+        Finally
+            PixUploader.My.Settings.autocopy = False
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MinimizingHidesToTheTrayWhenSetTo()
+        Dim form As Main_Form = App()
+        Try
+            ' The window manager minimizes the window a moment later.
+            PixUploader.My.Settings.tray = 0
+            UI(Sub() form.WindowState = FormWindowState.Minimized)
+            Assert.True(WaitUntil(Function() Ask(Function() form.WindowState) = FormWindowState.Minimized))
+            Assert.True(Ask(Function() form.Visible))
+            Assert.False(Ask(Function() form.NotifyIcon1.Visible))
+            UI(Sub() form.WindowState = FormWindowState.Normal)
+            Assert.True(WaitUntil(Function() Ask(Function() form.WindowState) = FormWindowState.Normal))
+            PixUploader.My.Settings.tray = 1
+            UI(Sub() form.WindowState = FormWindowState.Minimized)
+            Assert.True(WaitUntil(Function() Not Ask(Function() form.Visible)))
+            Assert.True(Ask(Function() form.NotifyIcon1.Visible))
+        Finally
+            PixUploader.My.Settings.tray = 0
+            UI(Sub() CallMember(form, "NotifyIcon1_MouseDoubleClick", form.NotifyIcon1, Nothing))
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ClosingHidesToTheTrayAndTheTrayMenusCloseEnds()
         Dim form As Main_Form = App()
         PixUploader.My.Settings.tray = 2
@@ -103,16 +150,22 @@ Public Class WindowTests
         Dim link2 As String = UploadTests.Uploaded(form, newer)
         UI(Sub() form.recently_uploaded.PerformClick())
         Dim recent As Recent = Ask(Function() PixUploader.My.MyProject.Forms.Recent)
-        Dim boxes = Function() Ask(Function() recent.P.Controls.OfType(Of PictureBox).Select(Function(b) b.ImageLocation.Trim()).ToArray())
+        Dim boxes = Function() Ask(Function() recent.P.Controls.OfType(Of PictureBox).Select(Function(b) b.ImageLocation).ToArray())
         Assert.Equal({link2, link1}, boxes())
         Assert.Equal("2 Images", Ask(Function() recent.Label2.Text))
         ' A left click copies a link, a middle click removes one.
         Dim first As PictureBox = Ask(Function() recent.P.Controls(0))
         UI(Sub() CallMember(recent, "Mouse_Up", first, Click(MouseButtons.Left)))
-        Assert.Equal(link2, Ask(Function() Clipboard.GetText()).Trim())
+        Assert.Equal(link2, Ask(Function() Clipboard.GetText()))
         UI(Sub() CallMember(recent, "Mouse_Down", first, Click(MouseButtons.Middle)))
         Assert.Equal({link1}, boxes())
-        Assert.Equal(vbCr & link1, PixUploader.My.Settings.uploads.Replace(vbLf, ""))
+        ' The list written back reads back the same from the settings file, as at the next start.
+        PixUploader.My.Settings.Save()
+        PixUploader.My.Settings.Reload()
+        UI(Sub() recent.Close())
+        UI(Sub() form.recently_uploaded.PerformClick())
+        recent = Ask(Function() PixUploader.My.MyProject.Forms.Recent)
+        Assert.Equal({link1}, boxes())
         ' Remove all, after Ok, empties the list, and Refresh builds it again.
         Reply = "OK"
         UI(Sub() recent.Button1.PerformClick())
