@@ -10,6 +10,7 @@ Public Class Config
             ' The image is loaded only to validate the file. An unreadable file jumps to err
             ' before the path is stored.
             Dim _tmp As Image = Image.FromFile(Browse.FileName)
+            _tmp.Dispose()
             My.Settings.logo = Browse.FileName
             LinkLabel1.Visible = False
             status.Text = "New logo saved"
@@ -237,7 +238,7 @@ err:
         If _Shell.Checked = True Then
 
             ' %1 passes the clicked file path to the executable.
-            Dim command As String = Application.ExecutablePath & " %1"
+            Dim command As String = """" & Application.ExecutablePath & """ ""%1"""
             Dim regi As Microsoft.Win32.RegistryKey
             ' Keys under SystemFileAssociations\image make the menu entry appear only for files
             ' Windows classes as images. Writing to ClassesRoot needs registry write access.
@@ -315,6 +316,7 @@ err:
                 ' frm is reloaded from the file unless a flag asks to keep the current bitmap.
                 ' Both flags are then reset so they apply only once.
                 If transparency = False And resizeit = False Then
+                    If frm IsNot Nothing Then frm.Dispose()
                     frm = CType(Image.FromFile(My.Settings.logo), Bitmap)
                 Else
                     resizeit = False
@@ -417,7 +419,8 @@ err:
         My.Settings.opacity = opct.Value
 
         If My.Settings.logo <> Nothing Then
-            Dim prevfn As Bitmap = CType(Image.FromFile(My.Settings.logo), Bitmap)
+            ' A copy, so that a palette logo such as a GIF takes Graphics and SetPixel too.
+            Dim prevfn As Bitmap = New Bitmap(Image.FromFile(My.Settings.logo))
             Dim g As Graphics = Graphics.FromImage(prevfn)
             Dim _bmp As Bitmap = prevfn
             Main_Form.log("1 :" & _bmp.GetPixel(1, 1).ToString)
@@ -425,7 +428,6 @@ err:
             g = Graphics.FromImage(prevfn)
             ' The alpha is derived from the slider. For example, 50% gives Int(0.5 * 255) = 127.
             Dim o As Integer = Int((opct.Value / 100) * 255)
-            o = 80
             Dim np As Color
             For x As Integer = 0 To _bmp.Width - 1
                 For ii As Integer = 0 To _bmp.Height - 1
@@ -528,7 +530,9 @@ err:
         Dim pnt As Point = New Point(0 + 4, 0 + 22)
         pntold = p - pnt
         Main_Form.log(pntold)
-        ' Logobox must hold an image, and the point must lie inside it, or GetPixel throws.
+        ' With no logo and no text the preview holds no image, and no colour is picked. The point
+        ' must lie inside the image, or GetPixel throws.
+        If Logobox.Image Is Nothing Then Exit Sub
         pbox = New Bitmap(Logobox.Image)
         colr = pbox.GetPixel(pntold.X, pntold.Y)
         Eyed.BackColor = colr

@@ -37,7 +37,7 @@ Partial Public Class Main_Form
 
             Dim user = data(1)
             Dim pw = data(2)
-            Dim pstr As String = "pli_login=LOGiN&pli_pass=" + pw + "&pli_user=" + user
+            Dim pstr As String = "pli_login=LOGiN&pli_pass=" + Uri.EscapeDataString(pw) + "&pli_user=" + Uri.EscapeDataString(user)
             Dim req = CType(WebRequest.Create(url), HttpWebRequest)
             req.ContentType = "application/x-www-form-urlencoded"
             req.ContentLength = pstr.Length
@@ -103,7 +103,7 @@ Partial Public Class Main_Form
 
         Dim user = data(1)
         Dim pw = data(2)
-        Dim pstr As String = "loginForm[password]=" + pw + "&loginForm[usernameemail]=" + user
+        Dim pstr As String = "loginForm[password]=" + Uri.EscapeDataString(pw) + "&loginForm[usernameemail]=" + Uri.EscapeDataString(user)
         Dim req = CType(WebRequest.Create(url), HttpWebRequest)
         req.ContentType = "application/x-www-form-urlencoded"
         req.ContentLength = pstr.Length
@@ -204,7 +204,7 @@ Partial Public Class Main_Form
                 MsgBox("There was an error, Please check your login details!")
             End If
 
-            Return responseReader.ReadToEnd()
+            Return Result
 
         Catch exc As Exception
             log("HttpPage: " & exc.Message)
@@ -236,7 +236,7 @@ Partial Public Class Main_Form
 
             Select Case HostSelect.SelectedIndex
                 Case 0
-                    thread2.Start("http://my.imageshack.us/auth.php?password=" + pw + "&username=" + usr)
+                    thread2.Start("http://my.imageshack.us/auth.php?password=" + Uri.EscapeDataString(pw) + "&username=" + Uri.EscapeDataString(usr))
                 Case 3
                     Dim data As New Collection
                     data.Add(usr)

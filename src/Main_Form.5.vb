@@ -105,7 +105,7 @@ Partial Public Class Main_Form
             ' The header is UTF-8, so non-ASCII file names take several bytes per character. That
             ' is why byte lengths, not string lengths, go into ContentLength.
             Dim headerbytes As Byte() = Encoding.UTF8.GetBytes(fileHeader)
-            Dim endbytes As Byte() = Encoding.ASCII.GetBytes(vbCrLf & "--" & boundary & vbCrLf)
+            Dim endbytes As Byte() = Encoding.ASCII.GetBytes(vbCrLf & "--" & boundary & "--" & vbCrLf)
 
             Dim stream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
             ' ContentLength must equal the bytes actually written: header bytes, file bytes and
@@ -135,6 +135,7 @@ Partial Public Class Main_Form
             End While
 
             requestStream.Write(endbytes, 0, endbytes.Length)
+            stream.Close() : requestStream.Close()
 
             Dim responseWeb As WebResponse = webRequest2.GetResponse()
             Dim responseStream As Stream = responseWeb.GetResponseStream()
@@ -189,7 +190,7 @@ Partial Public Class Main_Form
 
 
             Dim headerbytes As Byte() = Encoding.UTF8.GetBytes(fileHeader)
-            Dim endbytes As Byte() = Encoding.ASCII.GetBytes(vbCrLf & "--" & boundary & vbCrLf)
+            Dim endbytes As Byte() = Encoding.ASCII.GetBytes(vbCrLf & "--" & boundary & "--" & vbCrLf)
 
             Dim stream As New FileStream(FileName, FileMode.Open, FileAccess.Read)
             webRequest2.ContentLength = headerbytes.Length + stream.Length + endbytes.Length
@@ -211,6 +212,7 @@ Partial Public Class Main_Form
             End While
 
             requestStream.Write(endbytes, 0, endbytes.Length)
+            stream.Close() : requestStream.Close()
 
             Dim responseWeb As WebResponse = webRequest2.GetResponse()
             Dim responseStream As Stream = responseWeb.GetResponseStream()
@@ -331,7 +333,7 @@ Partial Public Class Main_Form
                         DLinx &= vbNewLine & up
 
                         For f = 0 To UBound(still)
-                            If still(f) = img Then count = f : Exit For
+                            If still(f) = sel(cnt - 1) Then count = f : Exit For
                         Next
                         If count > -1 Then
                             still = myArray.removeAt(still, count, 0)
@@ -420,13 +422,13 @@ Partial Public Class Main_Form
             Pict.ImageLocation = dfiles(0)
         Else
 
-            ' A path with a scheme ("://") is a web address. The name after the last "/"
+            ' A path with a scheme ("://") is a web address. The name after the last "/" or "\"
             ' ("http://a/b/pic.png" gives "pic.png") is downloaded into the temp folder by
             ' BackgroundWorker1, and no upload starts here.
             If pth.Contains("://") Then
                 'from web
                 Dim x As String = pth
-                imgname = x.Substring(x.LastIndexOf("/") + 1)
+                imgname = x.Substring(x.Replace("\", "/").LastIndexOf("/") + 1)
                 pth = Path.GetTempPath & imgname
                 Dim arg As String() = {x, pth}
                 BackgroundWorker1.RunWorkerAsync(arg)

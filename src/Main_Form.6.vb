@@ -18,11 +18,11 @@ Partial Public Class Main_Form
             If html <> Nothing Then
                 imtemp = html.Substring(html.IndexOf("<img "))
                 imtemp = imtemp.Substring(imtemp.IndexOf("src=") + 4)
-                imtemp = imtemp.Substring(1, imtemp.IndexOf(">") - 2)
+                imtemp = imtemp.Substring(1, imtemp.IndexOf(imtemp(0), 1) - 1)
 
-                ' The temp file keeps the name after the last slash, e.g. a.png saved as the temp
-                ' folder plus a.png.
-                Rx = imtemp.Substring(imtemp.LastIndexOf("/") + 1)
+                ' The temp file keeps the name after the last slash or backslash, e.g. a.png saved as
+                ' the temp folder plus a.png, so it stays in the temp folder.
+                Rx = imtemp.Substring(imtemp.Replace("\", "/").LastIndexOf("/") + 1)
                 Dim Fmimg As Imaging.ImageFormat = Imaging.ImageFormat.Jpeg
                 Dim Fm As String = imtemp.Substring(imtemp.Length - 3)
                 ' Only lowercase three-letter endings match; anything else keeps the Jpeg default.
@@ -181,12 +181,12 @@ Partial Public Class Main_Form
         regKey.SetValue("URL Protocol", "")
 
         regKey1 = My.Computer.Registry.ClassesRoot.CreateSubKey("pix").CreateSubKey("shell").CreateSubKey("open").CreateSubKey("command")
-        regKey1.SetValue("", Application.ExecutablePath & " %1")
+        regKey1.SetValue("", """" & Application.ExecutablePath & """ ""%1""")
         regKeys = My.Computer.Registry.ClassesRoot.OpenSubKey("*").OpenSubKey("shell", True)
-        ' DeleteSubKeyTree throws when a key is absent. Both deletes share this Try, so a missing
-        ' first key skips the second.
+        ' DeleteSubKeyTree throws when a key is absent, so the first, which may be gone already, is
+        ' deleted without throwing and the second is still reached.
         Try
-            regKeys.DeleteSubKeyTree("Upload with PixUploader")
+            regKeys.DeleteSubKeyTree("Upload with PixUploader", False)
             regKeys.DeleteSubKeyTree("Upload with Pix Uploader")
         Catch ex As Exception
 

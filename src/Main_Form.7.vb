@@ -49,7 +49,7 @@ Partial Public Class Main_Form
                 Else
                     usrfield.Text = "registered e-mail"
                     pwfield.Text = "password1"
-                    log_in.Location = New Point(log_in.Location.X - 180, log_in.Location.Y)
+                    log_in.Location = New Point(461 - 180, log_in.Location.Y)
                 End If
                 log_in.Visible = True
                 log_in.Image = My.Resources.delete
@@ -153,7 +153,7 @@ Partial Public Class Main_Form
                     usrfield.Visible = False
                     log_in.Visible = False
                     welcome.Visible = True
-                    log_in.Location = log_in.Location + New Point(180, 0)
+                    log_in.Location = New Point(461, log_in.Location.Y)
                     welcome.Text = "e-mail saved"
                     showlogin.Image = My.Resources.logout
                     showlogin.Tag = "logout"
@@ -267,7 +267,8 @@ Partial Public Class Main_Form
 
     Private Sub login_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles pwfield.TextChanged, usrfield.TextChanged
         Dim b As TextBox = DirectCast(sender, TextBox)
-        If usrfield.Text <> "" And (usrfield.Text <> "username / e-mail" Or usrfield.Text <> "registered e-mail") And pwfield.Text <> "" And (pwfield.Text <> "password" Or pwfield.Text <> "password1") Then
+        ' The prompts are no account. The e-mail alone fills the hidden password field with "password1".
+        If usrfield.Text <> "" And (usrfield.Text <> "username / e-mail" And usrfield.Text <> "registered e-mail") And pwfield.Text <> "" And pwfield.Text <> "password" Then
             log_in.Image = My.Resources.login
             log_in.Tag = "in"
         Else
@@ -390,7 +391,10 @@ Partial Public Class Main_Form
 
     Private Sub login_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles pwfield.KeyDown, usrfield.KeyDown
         If e.KeyCode = Keys.Enter Then
-            If log_in.Tag = "in" Then
+            ' Another host's fields log in as its arrow does.
+            If log_in.Tag = "in" And HostSelect.SelectedIndex <> 0 Then
+                login_mup(log_in, New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            ElseIf log_in.Tag = "in" Then
                 log_in.Visible = False
                 th.Style = AnimatedThrobber.Nomad.Controls.ThrobberStyle.Heartbeat
                 th.Size = New System.Drawing.Size(24, 25)

@@ -180,18 +180,17 @@ Public Class Recent
                     End If
                 Next
             End If
-            ' The list is rebuilt in panel order, with vbCr placed before each link. The leading
-            ' separator this produces is what Recent_Load relies on when it skips the last piece.
-            My.Settings.uploads = ""
-            For Each pictr As PictureBox In P.Controls
-                My.Settings.uploads = My.Settings.uploads & vbCr & pictr.ImageLocation.ToString
-
-            Next
+            ' The list is rebuilt from all the stored links, also those past the boxes shown, less
+            ' this one: oldest first, as the uploads were added, with vbCr placed before each link.
+            ' The leading separator this produces is what Recent_Load relies on when it skips the
+            ' last piece.
+            Linx = myArray.removeAt(Linx, Array.IndexOf(Linx, pict.ImageLocation))
+            My.Settings.uploads = String.Join(vbCr, Linx.Reverse())
             HScrollBar1.Visible = True
         End If
-        ' Once the last box is gone, the saved list is emptied so the next load reports no
+        ' Once the last stored link is gone, the saved list is emptied so the next load reports no
         ' uploads.
-        If P.Controls.Count = 0 Then
+        If Linx.Length = 1 Then
             My.Settings.uploads = ""
 
         End If
@@ -410,8 +409,10 @@ Public Class Recent
         Dim ctrl As Control = ContextMenuStrip1.SourceControl
         HScrollBar1.Visible = True
         P.Controls.Remove(ctrl)
+        ' The saved list is rebuilt as in Mouse_Down.
+        Linx = myArray.removeAt(Linx, Array.IndexOf(Linx, CType(ctrl, PictureBox).ImageLocation))
+        My.Settings.uploads = String.Join(vbCr, Linx.Reverse())
         If P.Controls.Count = 0 Then
-            My.Settings.uploads = ""
             Exit Sub
         End If
         P.Controls.Item(0).Location = New Point(20, 3)
@@ -419,12 +420,6 @@ Public Class Recent
             If j > 0 Then
                 P.Controls.Item(j).Location = P.Controls.Item(j - 1).Location + New Point((P.Height) + 20, 0)
             End If
-        Next
-        ' The saved list uses the same vbCr-prefixed format as in Mouse_Down.
-        My.Settings.uploads = ""
-        For Each pictr As PictureBox In P.Controls
-            My.Settings.uploads = My.Settings.uploads & vbCr & pictr.ImageLocation.ToString
-
         Next
         HScrollBar1.Visible = True
     End Sub
@@ -582,7 +577,7 @@ Public Class Recent
             AddHandler Me.MouseMove, AddressOf M_Move
             AddHandler P2.MouseDown, AddressOf M_Down
             AddHandler P2.MouseMove, AddressOf M_Move
-            AddHandler P2.MouseMove, AddressOf M_Up
+            AddHandler P2.MouseUp, AddressOf M_Up
             P2.Cursor = Cursors.SizeNS
 
         ElseIf Light.Text = "Return" Then
@@ -592,7 +587,7 @@ Public Class Recent
             RemoveHandler Me.MouseMove, AddressOf M_Move
             RemoveHandler P2.MouseDown, AddressOf M_Down
             RemoveHandler P2.MouseMove, AddressOf M_Move
-            AddHandler P2.MouseUp, AddressOf M_Up
+            RemoveHandler P2.MouseUp, AddressOf M_Up
             P2.Cursor = Cursors.Arrow
             P2.BackColor = P.BackColor
             Me.MinimumSize = New Size(179, 174)

@@ -59,6 +59,27 @@ Public Class ConfigTests
     End Sub
 
     <Fact>
+    Public Sub TheOpacitySliderFadesAPaletteLogoAndAnEmptyPreviewPicksNoColour()
+        Dim config As Config = OpenSettings()
+        Dim logo As String = IO.Path.Combine(IO.Path.GetTempPath(), "pixtests-logo.gif")
+        Using gif As New Bitmap(Picture("giflogo.png", Color.Red, 10, 10))
+            gif.Save(logo, Imaging.ImageFormat.Gif)
+        End Using
+        PixUploader.My.Settings.logo = logo
+        UI(Sub()
+               config.opct.Value = 50
+               CallMember(config, "opacity_Scroll", config.opct, EventArgs.Empty)
+           End Sub)
+        Assert.Equal(127, Ask(Function() CType(config.Logobox.Image, Bitmap).GetPixel(5, 5).A))
+        PixUploader.My.Settings.logo = ""
+        UI(Sub()
+               config.Logobox.Image = Nothing
+               CallMember(config, "Logobox_Click", config.Logobox, EventArgs.Empty)
+           End Sub)
+        Assert.Null(Ask(Function() config.Logobox.Image))
+    End Sub
+
+    <Fact>
     Public Sub ThePositionBoxesMakeTheCheckString()
         Dim config As Config = OpenSettings()
         UI(Sub() CallMember(config, "LinkLabel1_LinkClicked", config.LinkLabel1, Nothing))
@@ -115,7 +136,7 @@ Public Class ConfigTests
                config.Apply.PerformClick()
            End Sub)
         Assert.True(PixUploader.My.Settings.shell)
-        Assert.Equal(Application.ExecutablePath & " %1", CStr(Registry.ClassesRoot.OpenSubKey(entry & "\command").GetValue("")))
+        Assert.Equal("""" & Application.ExecutablePath & """ ""%1""", CStr(Registry.ClassesRoot.OpenSubKey(entry & "\command").GetValue("")))
         UI(Sub()
                config._Shell.Checked = False
                config.Apply.PerformClick()

@@ -24,6 +24,8 @@ End Class
 
 Public Module Harness
     Public Port As Integer
+    ' The stand-in account's password, with characters that a form or query string must encode.
+    Public Const Password As String = "se&c+ret"
     Public ReadOnly Messages As New List(Of String)
     ' The button the watcher clicks on a message box that has it; otherwise it clicks OK.
     Public Reply As String = "Yes"
@@ -41,7 +43,7 @@ Public Module Harness
         Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
         probe.Start() : Port = CType(probe.LocalEndpoint, IPEndPoint).Port : probe.Stop()
         Dim store As String = Path.Combine(Path.GetTempPath(), "pixtests-" & Port)
-        Background(Sub() ImageHosts.ImageHosts.Main({Port.ToString(), "demo", "secret", store}))
+        Background(Sub() ImageHosts.ImageHosts.Main({Port.ToString(), "demo", Password, store}))
         WebRequest.DefaultWebProxy = New WebProxy("http://127.0.0.1:" & Port)
         Environment.SetEnvironmentVariable("http_proxy", "http://127.0.0.1:" & Port)
         ' Mono ends the program on an exception in a window's message handling (its LinkLabel painter throws

@@ -27,7 +27,7 @@ Public Class LoginTests
     Public Sub LoggingInWelcomesTheUserAndKeepsTheCookies()
         PixUploader.My.Settings.remember = True
         PixUploader.My.Settings.im_usr = ""
-        Dim form As Main_Form = LogIn("demo", "secret")
+        Dim form As Main_Form = LogIn("demo", Password)
         Assert.True(WaitUntil(Function() Ask(Function() form.welcome.Text) = "Welcome back demo"))
         Assert.True(WaitUntil(Function() Ask(Function() form.myimgs.Visible)))
         Assert.Equal("logout", Ask(Function() CStr(form.showlogin.Tag)))
@@ -52,7 +52,7 @@ Public Class LoginTests
     <Fact>
     Public Sub LoggingOutClearsTheSessionAndTheStoredAccount()
         PixUploader.My.Settings.remember = True
-        Dim form As Main_Form = LogIn("demo", "secret")
+        Dim form As Main_Form = LogIn("demo", Password)
         Assert.True(WaitUntil(Function() Ask(Function() CStr(form.showlogin.Tag)) = "logout"))
         UI(Sub() CallMember(form, "login_mup", form.showlogin, Left))
         Assert.Equal("login", Ask(Function() CStr(form.showlogin.Tag)))
@@ -65,6 +65,30 @@ Public Class LoginTests
     End Sub
 
     <Fact>
+    Public Sub APromptIsNoAccountAndEnterSavesTheEmailOfTheHostShown()
+        Dim form As Main_Form = UploadTests.Ready(0)
+        UI(Sub()
+               If CStr(form.showlogin.Tag) = "logout" Then CallMember(form, "login_mup", form.showlogin, Left)
+               CallMember(form, "login_mup", form.showlogin, Left)
+               form.usrfield.Text = "demo"
+           End Sub)
+        ' The password field still shows its prompt.
+        Assert.Equal("out", Ask(Function() CStr(form.log_in.Tag)))
+        ' The fields stay up for easy-upload, as mini mode and back shows them: Enter saves its e-mail, each time.
+        PixUploader.My.Settings.im_usr = "demo"
+        UI(Sub()
+               form.HostSelect.SelectedIndex = 1
+               form.usrfield.Text = "me@example.org"
+               form.pwfield.Text = "x"
+               CallMember(form, "login_KeyDown", form.usrfield, New KeyEventArgs(Keys.Enter))
+               CallMember(form, "login_KeyDown", form.usrfield, New KeyEventArgs(Keys.Enter))
+           End Sub)
+        Assert.Equal("me@example.org", GetField(form, "mail"))
+        Assert.Equal("demo", PixUploader.My.Settings.im_usr)
+        Assert.Equal(New Point(461, 11), Ask(Function() form.log_in.Location))
+    End Sub
+
+    <Fact>
     Public Sub ARememberedAccountLogsInWhenTheWindowIsShown()
         Dim form As Main_Form = UploadTests.Ready(0)
         UI(Sub()
@@ -74,7 +98,7 @@ Public Class LoginTests
         PixUploader.My.Settings.remember = True
         PixUploader.My.Settings.im_usr = "demo"
         ' The arrow stores the password field as shown, with the mark a remembered password carries.
-        PixUploader.My.Settings.im_pw = "remo###thissecret"
+        PixUploader.My.Settings.im_pw = "remo###this" & Password
         UI(Sub() CallMember(form, "OnShown", EventArgs.Empty))
         Assert.False(Ask(Function() form.HostSelect.Visible))
         Assert.True(WaitUntil(Function() Ask(Function() form.welcome.Text) = "Welcome back demo"))

@@ -10,7 +10,7 @@ Public Class StartTests
         ' App() waited for Form1_Load to mark the login picture; its last step registers the pix: link protocol.
         Assert.True(Ask(Function() form.Visible))
         Dim command As RegistryKey = Registry.ClassesRoot.OpenSubKey("pix\shell\open\command")
-        Assert.EndsWith(" %1", CStr(command.GetValue("")))
+        Assert.Equal("""" & Application.ExecutablePath & """ ""%1""", CStr(command.GetValue("")))
     End Sub
 
     <Fact>

@@ -100,7 +100,7 @@ Public Class UploadTests
         Dim file As String = Picture("page.png", Color.Olive)
         Dim web As String = UploadByCommandLine(form, file)
         Ready()
-        Dim drop As New DragEventArgs(New DataObject(DataFormats.Html, "<p><img src=""" & web & """></p>"), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
+        Dim drop As New DragEventArgs(New DataObject(DataFormats.Html, "<p><img src=""" & web & """ alt=""page""></p>"), 0, 0, 0, DragDropEffects.All, DragDropEffects.All)
         UI(Sub() CallMember(form, "OnDragDrop", drop))
         Assert.NotEqual(web, Uploaded(form, file))
     End Sub

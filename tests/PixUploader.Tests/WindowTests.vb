@@ -139,6 +139,20 @@ Public Class WindowTests
     End Sub
 
     <Fact>
+    Public Sub RemovingOneOfTheNewest20KeepsEveryOtherStoredLinkInOrder()
+        Dim form As Main_Form = App()
+        Dim links As String() = Enumerable.Range(1, 55).Select(Function(i) "http://imagik.fr/uploads/gone" & i).ToArray()
+        PixUploader.My.Settings.uploads = String.Concat(links.Select(Function(link) vbNewLine & link))
+        UI(Sub() form.recently_uploaded.PerformClick())
+        Dim recent As Recent = Ask(Function() PixUploader.My.MyProject.Forms.Recent)
+        Assert.Equal(20, Ask(Function() recent.P.Controls.Count))
+        UI(Sub() CallMember(recent, "Mouse_Down", recent.P.Controls(1), Click(MouseButtons.Middle)))
+        UI(Sub() recent.Close())
+        Dim kept As String() = PixUploader.My.Settings.uploads.Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        Assert.Equal(links.Where(Function(link) link <> links(53)), kept)
+    End Sub
+
+    <Fact>
     Public Sub RecentImagesShowsTheStoredLinksNewestFirst()
         Dim form As Main_Form = UploadTests.Ready(3)
         Dim older As String = Picture("older.png", Color.Brown), newer As String = Picture("newer.png", Color.Cyan)
