@@ -267,7 +267,7 @@ Partial Public Class Main_Form
 
     Private Sub login_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles pwfield.TextChanged, usrfield.TextChanged
         Dim b As TextBox = DirectCast(sender, TextBox)
-        ' The prompts are no account. The e-mail alone fills the hidden password field with "password1".
+        ' A prompt is no account. The e-mail-only fields hold "password1" in their hidden password field.
         If usrfield.Text <> "" And (usrfield.Text <> "username / e-mail" And usrfield.Text <> "registered e-mail") And pwfield.Text <> "" And pwfield.Text <> "password" Then
             log_in.Image = My.Resources.login
             log_in.Tag = "in"
