@@ -183,16 +183,10 @@ Public Class Recent
             ' The list is rebuilt from all the stored links, also those past the boxes shown, less
             ' this one: oldest first, as the uploads were added, with vbCr placed before each link.
             ' The leading separator this produces is what Recent_Load relies on when it skips the
-            ' last piece.
+            ' last piece. With no link left it is empty, so the next load reports no uploads.
             Linx = myArray.removeAt(Linx, Array.IndexOf(Linx, pict.ImageLocation))
             My.Settings.uploads = String.Join(vbCr, Linx.Reverse())
             HScrollBar1.Visible = True
-        End If
-        ' Once the last stored link is gone, the saved list is emptied so the next load reports no
-        ' uploads.
-        If Linx.Length = 1 Then
-            My.Settings.uploads = ""
-
         End If
         Exit Sub
     End Sub
