@@ -503,3 +503,11 @@ Partial Public Class Main_Form
 
 
 End Class
+
+''' <summary>
+''' What an upload function returns: the picture's direct link, and whether the upload went through.
+''' </summary>
+Public Structure ReturnedURLs
+    Public DirectLinkURL As String
+    Public Exitoso As Boolean
+End Structure

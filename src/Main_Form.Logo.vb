@@ -1,41 +1,6 @@
 Partial Public Class Main_Form
     Inherits System.Windows.Forms.Form
 
-    Delegate Sub SetCallBack(ByRef ctrl As Control, ByVal obj As Object)
-    Delegate Sub SetCallBack2(ByRef ctrl As Control, ByVal obj As Object)
-
-    ' Thread bodies: each hands the object that its thread's Start was given to the form's method for that work.
-    Private Sub UploadAsync(ByVal files As Object)
-        imageupload(files)
-    End Sub
-    Private Sub UploadAsync4(ByVal files As Object)
-        imageupload(files)
-    End Sub
-    Private Sub aa(ByVal files As Object)
-        imageupload(files)
-    End Sub
-    Private Sub ab(ByVal files As Object)
-        imageupload(files)
-    End Sub
-    Private Sub z(ByVal files As Object)
-        imageupload(files)
-    End Sub
-    Private Sub UploadAsync2(ByVal url As Object)
-        im_login(url)
-    End Sub
-    Private Sub x(ByVal url As Object)
-        im_login(url)
-    End Sub
-    Private Sub UploadAsync3(ByVal account As Object)
-        Loginto2(account)
-    End Sub
-    Private Sub y(ByVal account As Object)
-        Loginto2(account)
-    End Sub
-    Private Sub UploadAsync5(ByVal account As Object)
-        Loginto(account)
-    End Sub
-
     ''' <summary>
     ''' Where frm, scaled by My.Settings.scale, sits on backgr for the position box chk: "1" to "9" pick the
     ''' cells of a 3x3 grid, row by row from the top left. Any other character gives X = -1.
@@ -81,11 +46,3 @@ Partial Public Class Main_Form
     End Function
 
 End Class
-
-''' <summary>
-''' What an upload function returns: the picture's direct link, and whether the upload went through.
-''' </summary>
-Public Structure ReturnedURLs
-    Public DirectLinkURL As String
-    Public Exitoso As Boolean
-End Structure

@@ -128,4 +128,39 @@ Partial Public Class Main_Form
             MyBase.Dispose(disposing)
         End Try
     End Sub
+
+    Delegate Sub SetCallBack(ByRef ctrl As Control, ByVal obj As Object)
+    Delegate Sub SetCallBack2(ByRef ctrl As Control, ByVal obj As Object)
+
+    ' Thread bodies: each hands the object that its thread's Start was given to the form's method for that work.
+    Private Sub UploadAsync(ByVal files As Object)
+        imageupload(files)
+    End Sub
+    Private Sub UploadAsync4(ByVal files As Object)
+        imageupload(files)
+    End Sub
+    Private Sub aa(ByVal files As Object)
+        imageupload(files)
+    End Sub
+    Private Sub ab(ByVal files As Object)
+        imageupload(files)
+    End Sub
+    Private Sub z(ByVal files As Object)
+        imageupload(files)
+    End Sub
+    Private Sub UploadAsync2(ByVal url As Object)
+        im_login(url)
+    End Sub
+    Private Sub x(ByVal url As Object)
+        im_login(url)
+    End Sub
+    Private Sub UploadAsync3(ByVal account As Object)
+        Loginto2(account)
+    End Sub
+    Private Sub y(ByVal account As Object)
+        Loginto2(account)
+    End Sub
+    Private Sub UploadAsync5(ByVal account As Object)
+        Loginto(account)
+    End Sub
 End Class
