@@ -29,7 +29,7 @@ Partial Public Class Main_Form
         Return rv
     End Function
 
-    Function Loginto2(ByVal data As Collection)
+    Function LoginToPicLeech(ByVal data As Collection)
         Dim cookie As Cookie
         Try
 
@@ -95,7 +95,7 @@ Partial Public Class Main_Form
         End Try
     End Function
 
-    Function Loginto(ByVal data As Collection)
+    Function LoginToPhotobucket(ByVal data As Collection)
 
         Dim Location As String
 
@@ -228,8 +228,8 @@ Partial Public Class Main_Form
 
             If thread2.ThreadState = System.Threading.ThreadState.Running Then thread2.Abort()
             If thread3.ThreadState = System.Threading.ThreadState.Running Then thread3.Abort()
-            thread2 = New Threading.Thread(AddressOf x)
-            thread3 = New Threading.Thread(AddressOf y)
+            thread2 = New Threading.Thread(AddressOf ImageShackLoginAsync)
+            thread3 = New Threading.Thread(AddressOf PicLeechLoginAsync)
             If pw.StartsWith("remo###this") = True Then
                 pw = pw.Substring(11)
             End If

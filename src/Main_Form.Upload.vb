@@ -369,7 +369,7 @@ Partial Public Class Main_Form
                 Next
                 Me.Invoke(inv, Cancel, True)
                 Me.Invoke(inv, Retry, False)
-                thread1 = New Threading.Thread(AddressOf z)
+                thread1 = New Threading.Thread(AddressOf UploadAsync)
                 thread1.Name = "thread" & tid.ToString
                 thread1.Start(dfiles)
 
@@ -454,7 +454,7 @@ Partial Public Class Main_Form
 
         End If
         'continue with another batch of uploads
-        thread1 = New Threading.Thread(AddressOf aa)
+        thread1 = New Threading.Thread(AddressOf UploadAsync)
         If dfiles IsNot Nothing Then
             firstcount = dfiles.Count
         End If
@@ -479,7 +479,7 @@ Partial Public Class Main_Form
                 thread1.Abort()
 
             End If
-            thread1 = New Thread(AddressOf ab)
+            thread1 = New Thread(AddressOf UploadAsync)
             firstcount = sel.Count
 
             thread1.Start(sel)

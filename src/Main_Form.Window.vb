@@ -215,7 +215,7 @@ Partial Public Class Main_Form
             End If
             If dfiles.Length > 0 Then
 
-                thread1 = New Thread(AddressOf z)
+                thread1 = New Thread(AddressOf UploadAsync)
                 thread1.Start(dfiles)
                 Cancel.BringToFront()
                 Cancel.Visible = True

@@ -62,12 +62,12 @@ Partial Public Class Main_Form
     ''' can be started only once, so running the same upload again needs a new Thread instance.
     ''' </summary>
     Dim thread1 As New System.Threading.Thread(AddressOf UploadAsync)
-    Dim thread2 As New System.Threading.Thread(AddressOf UploadAsync2)
-    Dim thread3 As New System.Threading.Thread(AddressOf UploadAsync3)
-    Dim thread4 As New System.Threading.Thread(AddressOf UploadAsync4)
-    Dim thread5 As New System.Threading.Thread(AddressOf UploadAsync5)
+    Dim thread2 As New System.Threading.Thread(AddressOf ImageShackLoginAsync)
+    Dim thread3 As New System.Threading.Thread(AddressOf PicLeechLoginAsync)
+    Dim thread4 As New System.Threading.Thread(AddressOf UploadAsync)
+    Dim thread5 As New System.Threading.Thread(AddressOf PhotobucketLoginAsync)
     Dim inv As SetCallBack = New SetCallBack(AddressOf invoke_it)
-    Dim inv2 As SetCallBack2 = New SetCallBack2(AddressOf invoke_it2)
+    Dim inv2 As SetCallBack = New SetCallBack(AddressOf invoke_it2)
     Dim th As AnimatedThrobber.Nomad.Controls.AnimatedThrobber = New AnimatedThrobber.Nomad.Controls.AnimatedThrobber
     ''' <summary>
     ''' These arrays stay Nothing until assigned, so any read before that needs a Nothing check.
@@ -130,37 +130,18 @@ Partial Public Class Main_Form
     End Sub
 
     Delegate Sub SetCallBack(ByRef ctrl As Control, ByVal obj As Object)
-    Delegate Sub SetCallBack2(ByRef ctrl As Control, ByVal obj As Object)
 
     ' Thread bodies: each hands the object that its thread's Start was given to the form's method for that work.
     Private Sub UploadAsync(ByVal files As Object)
         imageupload(files)
     End Sub
-    Private Sub UploadAsync4(ByVal files As Object)
-        imageupload(files)
-    End Sub
-    Private Sub aa(ByVal files As Object)
-        imageupload(files)
-    End Sub
-    Private Sub ab(ByVal files As Object)
-        imageupload(files)
-    End Sub
-    Private Sub z(ByVal files As Object)
-        imageupload(files)
-    End Sub
-    Private Sub UploadAsync2(ByVal url As Object)
+    Private Sub ImageShackLoginAsync(ByVal url As Object)
         im_login(url)
     End Sub
-    Private Sub x(ByVal url As Object)
-        im_login(url)
+    Private Sub PicLeechLoginAsync(ByVal account As Object)
+        LoginToPicLeech(account)
     End Sub
-    Private Sub UploadAsync3(ByVal account As Object)
-        Loginto2(account)
-    End Sub
-    Private Sub y(ByVal account As Object)
-        Loginto2(account)
-    End Sub
-    Private Sub UploadAsync5(ByVal account As Object)
-        Loginto(account)
+    Private Sub PhotobucketLoginAsync(ByVal account As Object)
+        LoginToPhotobucket(account)
     End Sub
 End Class
