@@ -453,9 +453,8 @@ err:
     End Sub
 
     Private Sub scale_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles skale.Scroll
-        Dim sel As Integer = skale.Value
         ' This must stay in step with the table in cfg_FormClosing.
-        Select Case sel
+        Select Case skale.Value
             Case 0
                 sklbl.Text = "x0.1"
                 My.Settings.scale1 = 0
@@ -527,7 +526,7 @@ err:
         ' below is also subtracted, so changing the border or tab layout shifts the sampled pixel.
         Dim p As Point = (MousePosition - Me.Location - Logobox.Location - TabPage1.Location - TabControl1.Location)
 
-        Dim pnt As Point = New Point(0 + 4, 0 + 22)
+        Dim pnt As Point = New Point(4, 22)
         pntold = p - pnt
         Main_Form.log(pntold)
         ' With no logo and no text the preview holds no image, and no colour is picked. The point
@@ -558,8 +557,7 @@ err:
 
         FontDialog1.Font = My.Settings.logofont
         If FontDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
-            Dim _fnt As Font = FontDialog1.Font
-            My.Settings.logofont = _fnt
+            My.Settings.logofont = FontDialog1.Font
         End If
         Call RefreshAll(Nothing, Nothing)
     End Sub

@@ -67,7 +67,6 @@ Partial Public Class Main_Form
                 password = SetCookie.Substring(SetCookie.IndexOf("pli_pass") + 9)
                 password = password.Substring(0, password.IndexOf(";"))
                 cookie = New Cookie
-                cookie = New Cookie
 
                 cookie.Path = "/"
                 cookie.Name = "pli_pass"
@@ -97,8 +96,6 @@ Partial Public Class Main_Form
 
     Function LoginToPhotobucket(ByVal data As Collection)
 
-        Dim Location As String
-
         Dim url As String = "http://photobucket.com/login"
 
         Dim user = data(1)
@@ -125,9 +122,6 @@ Partial Public Class Main_Form
             Me.Invoke(inv2, New Object() {Label2, "loginerr"})
             Return " "
         End If
-        Dim SetCookie As String = rsp.Headers("Set-Cookie")
-
-        Location = rsp.Headers("Location")
         Return rsp
     End Function
 
@@ -319,7 +313,6 @@ Partial Public Class Main_Form
 		HTML = HTML.Substring(HTML.IndexOf("http://imagik.fr/thumb/") + "http://imagik.fr/thumb/".Length)
 		HTML = HTML.Substring(0, HTML.IndexOf("."))
 
-		Dim rs As Boolean = IsNumeric(HTML)
 		If IsNumeric(HTML) = False Then
 			Return aReturnedURLs
 		End If

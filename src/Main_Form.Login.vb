@@ -121,7 +121,6 @@ Partial Public Class Main_Form
                     th.Size = New System.Drawing.Size(24, 25)
                     th.Name = "thb"
                     th.Parent = Me.GroupBox1
-                    Dim p As Point = log_in.Location
                     th.Location = log_in.Location + New Point(2, 4)
                     th.Visible = True
                     HostSelect.Visible = False
@@ -163,7 +162,6 @@ Partial Public Class Main_Form
                     th.Size = New System.Drawing.Size(24, 25)
                     th.Name = "thb"
                     th.Parent = Me.GroupBox1
-                    Dim p As Point = log_in.Location
                     th.Location = log_in.Location + New Point(2, 4)
                     th.Visible = True
                     HostSelect.Visible = False
@@ -196,7 +194,6 @@ Partial Public Class Main_Form
                     th.Size = New System.Drawing.Size(24, 25)
                     th.Name = "thb"
                     th.Parent = Me.GroupBox1
-                    Dim p As Point = log_in.Location
                     th.Location = log_in.Location + New Point(2, 4)
                     th.Visible = True
                     HostSelect.Visible = False
@@ -266,7 +263,6 @@ Partial Public Class Main_Form
     End Sub
 
     Private Sub login_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles pwfield.TextChanged, usrfield.TextChanged
-        Dim b As TextBox = DirectCast(sender, TextBox)
         ' A prompt is no account. The e-mail-only fields hold "password1" in their hidden password field.
         If usrfield.Text <> "" And (usrfield.Text <> "username / e-mail" And usrfield.Text <> "registered e-mail") And pwfield.Text <> "" And pwfield.Text <> "password" Then
             log_in.Image = My.Resources.login
@@ -400,7 +396,6 @@ Partial Public Class Main_Form
                 th.Size = New System.Drawing.Size(24, 25)
                 th.Name = "thb"
                 th.Parent = Me.GroupBox1
-                Dim p As Point = log_in.Location
                 th.Location = log_in.Location + New Point(2, 4)
                 th.Visible = True
                 HostSelect.Visible = False

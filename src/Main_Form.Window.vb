@@ -273,7 +273,7 @@ Partial Public Class Main_Form
         Pict.Show()
         Pict.SizeMode = PictureBoxSizeMode.Zoom
         Pict.Visible = True
-        Pict.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Left, AnchorStyles)
+        Pict.Anchor = AnchorStyles.Top Or AnchorStyles.Left
         Lbl.Location = New Point(2, 2)
         Lbl.Show()
 
@@ -295,7 +295,7 @@ Partial Public Class Main_Form
         rf.Name = "refresh"
         rf.Location = New Point(60, 2)
 
-        rf.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Left, AnchorStyles)
+        rf.Anchor = AnchorStyles.Top Or AnchorStyles.Left
         rf.Size = New Point(22, 18)
         rf.Visible = False
         rf.CreateControl()
@@ -350,7 +350,7 @@ Partial Public Class Main_Form
             Me.ShowInTaskbar = True
             Host.Visible = False
             Me.FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
-            Pict.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right, AnchorStyles)
+            Pict.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
             Pict.Location = New System.Drawing.Point(68, 58)
             Pict.Size = New Size(500, 338)
             Pict.SizeMode = PictureBoxSizeMode.CenterImage
@@ -439,7 +439,7 @@ Partial Public Class Main_Form
 
         Me.ShowInTaskbar = True
         Me.FormBorderStyle = Windows.Forms.FormBorderStyle.Sizable
-        Pict.Anchor = CType(AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right, AnchorStyles)
+        Pict.Anchor = AnchorStyles.Top Or AnchorStyles.Bottom Or AnchorStyles.Left Or AnchorStyles.Right
         Pict.Location = New System.Drawing.Point(68, 58)
         Pict.Size = New Size(500, 300)
         Pict.SizeMode = PictureBoxSizeMode.CenterImage

@@ -207,7 +207,6 @@ Public Class Recent
         pict.BorderStyle = BorderStyle.FixedSingle
     End Sub
     Sub Mouse_Move(ByVal sender As Object, ByVal e As MouseEventArgs)
-        Dim pict As PictureBox = sender
         current = Control.MousePosition
     End Sub
     Private Sub Pict_DragLeave(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -260,8 +259,6 @@ Public Class Recent
     End Sub
     Private Sub Recent_Res(ByVal sender As Object, ByVal e As EventArgs) Handles Me.ResizeEnd
 
-        Dim w As Integer = Me.Width
-        Dim h As Integer = Me.Height
         P.Height = Me.Height - 100
         Dim c As Integer = P.Controls.Count
         For i = 0 To c - 1
@@ -296,9 +293,6 @@ Public Class Recent
         Exit Sub
     End Sub
     Private Sub Panel1_ControlRemoved(ByVal sender As Object, ByVal e As System.Windows.Forms.ControlEventArgs) Handles P.ControlRemoved
-        Dim w As Integer = Me.Width
-        Dim h As Integer = Me.Height
-
         Dim c As Integer = P.Controls.Count
         P.Width = c * (P.Height + 20)
         HScrollBar1.Maximum = P.Width / 10
