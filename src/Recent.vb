@@ -180,15 +180,20 @@ Public Class Recent
                     End If
                 Next
             End If
-            ' The list is rebuilt from all the stored links, also those past the boxes shown, less
-            ' this one: oldest first, as the uploads were added, with vbCr placed before each link.
-            ' The leading separator this produces is what Recent_Load relies on when it skips the
-            ' last piece. With no link left it is empty, so the next load reports no uploads.
-            Linx = myArray.removeAt(Linx, Array.IndexOf(Linx, pict.ImageLocation))
-            My.Settings.uploads = String.Join(vbCr, Linx.Reverse())
+            ForgetLink(pict.ImageLocation)
             HScrollBar1.Visible = True
         End If
         Exit Sub
+    End Sub
+    ''' <summary>
+    ''' The saved list is rebuilt from all the stored links, also those past the boxes shown, less
+    ''' link: oldest first, as the uploads were added, with vbCr placed before each link. The
+    ''' leading separator this produces is what Recent_Load relies on when it skips the last piece.
+    ''' With no link left it is empty, so the next load reports no uploads.
+    ''' </summary>
+    Private Sub ForgetLink(ByVal link As String)
+        Linx = myArray.removeAt(Linx, Array.IndexOf(Linx, link))
+        My.Settings.uploads = String.Join(vbCr, Linx.Reverse())
     End Sub
     Sub Mouse_Up(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         If e.Button <> Windows.Forms.MouseButtons.Left Then
@@ -397,9 +402,7 @@ Public Class Recent
         Dim ctrl As Control = ContextMenuStrip1.SourceControl
         HScrollBar1.Visible = True
         P.Controls.Remove(ctrl)
-        ' The saved list is rebuilt as in Mouse_Down.
-        Linx = myArray.removeAt(Linx, Array.IndexOf(Linx, CType(ctrl, PictureBox).ImageLocation))
-        My.Settings.uploads = String.Join(vbCr, Linx.Reverse())
+        ForgetLink(CType(ctrl, PictureBox).ImageLocation)
         If P.Controls.Count = 0 Then
             Exit Sub
         End If
